@@ -1,7 +1,7 @@
 Public Class Slidebar
     Inherits System.Windows.Forms.ContainerControl
 
-    Event BeforeSlide(ByVal Expanding As Boolean, ByVal Cancel As Boolean)
+    Event BeforeSlide(ByVal Expanding As Boolean, ByRef Cancel As Boolean)
     Event AfterSlide()
 
 #Region " State Constants "
