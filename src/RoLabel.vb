@@ -81,7 +81,9 @@ Public Class RoLabel
 
 
         ' Paint the background
-        gr.FillRectangle(New SolidBrush(Me.BackColor), e.ClipRectangle)
+        Using back As New SolidBrush(Me.BackColor)
+            gr.FillRectangle(back, e.ClipRectangle)
+        End Using
 
 
         ' Draw the border
@@ -102,7 +104,10 @@ Public Class RoLabel
         gr.RotateTransform(_angle)
 
         ' Paint the text
-        gr.DrawString(_text, Me.Font, New SolidBrush(Me.ForeColor), 0, 0, sf)
+        Using fore As New SolidBrush(Me.ForeColor)
+            gr.DrawString(_text, Me.Font, fore, 0, 0, sf)
+        End Using
+        sf.Dispose()
 
     End Sub
 

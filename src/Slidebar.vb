@@ -70,7 +70,9 @@ Public Class Slidebar
 
     Private Sub Slidebar_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         Dim g As Graphics = e.Graphics
-        g.FillRectangle(New SolidBrush(Me.BackColor), e.ClipRectangle)
+        Using back As New SolidBrush(Me.BackColor)
+            g.FillRectangle(back, e.ClipRectangle)
+        End Using
         ControlPaint.DrawBorder(g, Me._edge, Me._bc, Me._bw, Me._bbs, Me._bc, Me._bw, Me._bbs, Me._bc, Me._bw, Me._bbs, Me._bc, Me._bw, Me._bbs)
     End Sub
 
@@ -88,8 +90,8 @@ Public Class Slidebar
         ' Evaluates whether to continue sliding
         Me.tmrSlide.Enabled = False
         ' Snaps to the target once within two steps. With ExpandedWidth 328 the step is 60, so
-        ' growing goes 25, 85, 145, 205, 265, then 328 on the fifth tick.
-        If System.Math.Abs(Me.Width - _destWidth) < Math.Abs(2 * _interval) Then
+        ' growing goes 25, 85, 145, 205, 265, then 328 on the fifth tick. A zero step snaps at once.
+        If System.Math.Abs(Me.Width - _destWidth) < Math.Abs(2 * _interval) Or _interval = 0 Then
             Me.Width = _destWidth
             ' Children appear only once growth ends, while collapsing hides them before shrinking
             ' starts.
