@@ -19,7 +19,7 @@ Public Class Slidebar
     Private _bc As System.Drawing.Color = SystemColors.GrayText
     Private _bbs As ButtonBorderStyle = ButtonBorderStyle.Solid
     Private _edge As Rectangle
-    Private _interval As Integer, _destWidth As Integer
+    Private _step As Integer, _destWidth As Integer
 
     Public Property ExpandedWidth() As Integer
         Get
@@ -91,7 +91,7 @@ Public Class Slidebar
         Me.tmrSlide.Enabled = False
         ' Snaps to the target once within two steps. With ExpandedWidth 328 the step is 60, so
         ' growing goes 25, 85, 145, 205, 265, then 328 on the fifth tick. A zero step snaps at once.
-        If System.Math.Abs(Me.Width - _destWidth) < Math.Abs(2 * _interval) Or _interval = 0 Then
+        If System.Math.Abs(Me.Width - _destWidth) < Math.Abs(2 * _step) Or _step = 0 Then
             Me.Width = _destWidth
             ' Children appear only once growth ends, while collapsing hides them before shrinking
             ' starts.
@@ -99,7 +99,7 @@ Public Class Slidebar
             RaiseEvent AfterSlide()
             Me.m_Moving = False
         Else ' Sliding still needs to occur
-            Me.Width = Me.Width + _interval
+            Me.Width = Me.Width + _step
             m_Moving = True
         End If
         Me.tmrSlide.Enabled = m_Moving
@@ -166,11 +166,11 @@ Public Class Slidebar
 
         If NewExpanding Then ' Grow the slidebar
             _destWidth = m_ExpandedWidth
-            _interval = (m_ExpandedWidth - COLLAPSED_WIDTH_PIXELS) \ 5
+            _step = (m_ExpandedWidth - COLLAPSED_WIDTH_PIXELS) \ 5
         Else ' Shrink the slidebar
             SetChildrenVisible(False)
             _destWidth = COLLAPSED_WIDTH_PIXELS + 1
-            _interval = (m_ExpandedWidth - COLLAPSED_WIDTH_PIXELS) \ -5
+            _step = (m_ExpandedWidth - COLLAPSED_WIDTH_PIXELS) \ -5
         End If
 
         tmrSlide.Enabled = True
