@@ -160,7 +160,7 @@ Public Class Slidebar
     Private Function DoSlide(ByVal NewExpanding As Boolean) As Boolean
         ' Widen or narrow the slidebar to the determined
         ' width, depending on the toggle state
-        If Not Me.ThrowBeforeSlide(NewExpanding) Then Return m_Expanded
+        If Not Me.RaiseBeforeSlide(NewExpanding) Then Return m_Expanded
 
         m_Moving = True
 
@@ -180,8 +180,8 @@ Public Class Slidebar
         Return NewExpanding
     End Function
 
-    Private Function ThrowBeforeSlide(ByVal NewExpanded As Boolean) As Boolean
-        ' Throws the BeforeSlide event. If this does not
+    Private Function RaiseBeforeSlide(ByVal NewExpanded As Boolean) As Boolean
+        ' Raises the BeforeSlide event. If this does not
         ' return an explicit False, DoSlide allows sliding
         ' and returns True
         Dim Cancel As Boolean
